@@ -8,6 +8,9 @@ Public Class PI
 
     Public Const K_GetWeight_Tracer As String = "GetWeight"
 
+    ''' <summary>The PI that the host created and initialised.</summary>
+    Public Shared Plugin As PI
+
 
     ''' <summary>
     ''' Returns Nothing when the dialog is cancelled. Otherwise it returns the text box value
@@ -103,7 +106,7 @@ Public Class PI
 #Region "iJ2BasePI Implementation"
 
     Private Sub PluginInitialized() Implements iJ2BasePI.PluginInitialized
-
+        Plugin = Me
 
     End Sub
 

@@ -1,13 +1,7 @@
 Imports IBSPI
 Imports IBS_DAL
 
-Public Class frmGetWeight
-
-    Public oTransaction As Transaction2
-    Public ItemDesc As String
-    Public UnitPrice As Decimal
-    Public oCDPlugin As iCustomerDisplay
-    Public oPI As PI
+Partial Public Class frmGetWeight
 
     Private Sub TXT_KeyUp(sender As Object, e As KeyEventArgs) Handles txtWeight.KeyUp
         ' The typed text is not checked here; PI.GetWeight converts it with CDec once the dialog
@@ -36,8 +30,8 @@ Public Class frmGetWeight
                     txtWeight.Text = dWeight
                     ' Puts the caret after the weight so that further typing appends to it.
                     txtWeight.SelectionStart = Convert.ToString(dWeight).Length
-                    Me.AcceptButton = btnOK
-                    btnOK.PerformClick()
+                    Me.AcceptButton = btnDone
+                    btnDone.PerformClick()
                 ElseIf Not oCDPlugin Is Nothing Then
                     oCDPlugin.DisplayLine(CType(UnitPrice, String).PadLeft(oCDPlugin.LineLength(2)), 2, True)
                 End If
@@ -71,7 +65,7 @@ Public Class frmGetWeight
 
     End Sub
 
-    Private Sub frmGetWeight_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmGetWeight_LoadCustomerDisplay(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not oCDPlugin Is Nothing Then
             oCDPlugin.DisplayLine(ItemDesc.PadRight(oCDPlugin.LineLength(1)), 1, True)
             oCDPlugin.DisplayLine(CType(UnitPrice, String).PadLeft(oCDPlugin.LineLength(2)), 2, True)

@@ -198,6 +198,11 @@ Public Class frmGetWeight
         End If
     End Sub
     Private Sub CloseDevice()
+        If _POSDevice Is Nothing Then Return
+        If _POSDevice.DeviceEnabled Then _POSDevice.DeviceEnabled = False
+        If _POSDevice.Claimed Then _POSDevice.Release()
+        _POSDevice.Close()
+        _POSDevice = Nothing
     End Sub
     Private Sub InitReading()
         ' The timer is created with 200 ms but polls once a second from here on.
