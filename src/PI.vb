@@ -14,8 +14,8 @@ Public Class PI
 
     ''' <summary>
     ''' Returns Nothing when the dialog is cancelled. Otherwise it returns the text box value
-    ''' converted by CDec, which uses the current culture and throws InvalidCastException on empty
-    ''' or non-numeric text.
+    ''' converted by CDec, which uses the current culture; the dialog does not close with OK while
+    ''' that text is not a number.
     ''' </summary>
     Public Function GetWeight(ItemDesc As String, UnitPrice As Decimal, oTransaction As IBS_DAL.Transaction2, oCDPlugin As IBSPI.iCustomerDisplay) As Decimal? Implements IBSPI.iGetWeight.GetWeight
 

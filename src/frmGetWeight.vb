@@ -282,14 +282,15 @@ Public Class frmGetWeight
             Catch ex As Exception
 
             End Try
-            ' Always restarted, even after a failed read, so polling goes on until the form
-            ' closes.
-            _tmrReadWeight.Start()
+            ' Restarted even after a failed read, so polling goes on until the form closes.
+            If Me.Visible Then _tmrReadWeight.Start()
         End Try
 
     End Sub
 
     Private Sub frmGetWeight_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+        ' OK with a weight that is not a number is refused, and the dialogue stays open.
+        If DialogResult = Windows.Forms.DialogResult.OK AndAlso Not Decimal.TryParse(txtWeight.Text, Nothing) Then e.Cancel = True : Return
         ' Stopped first so no tick runs against a closing form.
         _tmrReadWeight.Stop()
         CloseDevice()

@@ -12,6 +12,10 @@ Public Class GetWeightTests
     Public Sub ReturnsTheTypedWeightWhenAcceptedAndNothingWhenCancelled()
         Dim oHost As New TestHost
         Assert.Equal(Of Decimal?)(1.5D, oHost.GetWeight(Sub(f)
+                                               ' OK on a weight that is not a number leaves the dialogue open.
+                                               Weight(f).Text = ""
+                                               TestHost.Find(Of Button)(f, "btnDone").PerformClick()
+                                               Assert.Equal(DialogResult.None, f.DialogResult)
                                                Weight(f).Text = "1.5"
                                                TestHost.Find(Of Button)(f, "btnDone").PerformClick()
                                            End Sub))
