@@ -132,7 +132,7 @@ Public Class frmGetWeight
             ' The saved name is matched case-insensitively. Two scales with the same description
             ' make SingleOrDefault throw.
             If Not oPI.oSettings.DeviceName.IsNullOrEmpty Then selectedScaleDevice = (From od In scaleDevices Where od.Key.Equals(oPI.oSettings.DeviceName, StringComparison.InvariantCultureIgnoreCase) _
-                                                                                    Select od).SingleOrDefault
+                                                                                    Select New KeyValuePair(Of String, DeviceInfo)?(od)).SingleOrDefault
             cmbDevices.Invoke(
                 Sub()
                     cmbDevices.DataSource = New BindingSource(scaleDevices, Nothing)

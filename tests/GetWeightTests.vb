@@ -64,6 +64,13 @@ Public Class GetWeightTests
                             End Sub)
             Assert.Contains("<DeviceName>Scale B</DeviceName>", oHost.Settings)
             Assert.False(oScale.IsOpen Or oScale.Claimed Or oScale.DeviceEnabled)
+
+            ' A saved scale that is no longer listed falls back to the first.
+            oHost = New TestHost With {.Settings = "<clsPluginSettings><DeviceName>Scale C</DeviceName></clsPluginSettings>"}
+            oHost.GetWeight(Sub(f)
+                                Assert.Equal("Scale A", TestHost.Find(Of ComboBox)(f, "cmbDevices").Text)
+                                f.Close()
+                            End Sub)
         Finally
             Environment.SetEnvironmentVariable("POS_SCALES", Nothing)
         End Try
