@@ -3,7 +3,7 @@ Imports IBS_DAL
 
 Partial Public Class frmGetWeight
 
-    Private Sub TXT_KeyUp(sender As Object, e As KeyEventArgs) Handles txtWeight.KeyUp
+    Private Sub txtWeight_KeyUp(sender As Object, e As KeyEventArgs) Handles txtWeight.KeyUp
         ' The typed text is not checked here; PI.GetWeight converts it with CDec once the dialog
         ' returns OK.
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Return Then
@@ -12,7 +12,7 @@ Partial Public Class frmGetWeight
         End If
     End Sub
 
-    Private Sub TXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtWeight.KeyPress
+    Private Sub txtWeight_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtWeight.KeyPress
         ' The query key is always swallowed, so it never reaches the text box. The scale is read
         ' only when GetWeightAF is empty.
         If e.KeyChar = ValueFormatting.ChrQuery Then

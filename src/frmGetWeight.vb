@@ -56,7 +56,7 @@ Public Class frmGetWeight
     ''' Implements the interface's read-only UnitPrice as text. The public Decimal UnitPrice is a
     ''' separate member.
     ''' </summary>
-    Private ReadOnly Property UnitPrice2 As String Implements iCDWeightDisplay.UnitPrice
+    Private ReadOnly Property UnitPriceText As String Implements iCDWeightDisplay.UnitPrice
         Get
             Return txtUnitPrice.Text
         End Get
@@ -218,7 +218,7 @@ Public Class frmGetWeight
 
         _tmrReadWeight.Start()
     End Sub
-    Private Sub POSDevice_DataEvent() Handles _tmrReadWeight.Elapsed
+    Private Sub tmrReadWeight_Elapsed() Handles _tmrReadWeight.Elapsed
         Try
             ' Timers.Timer raises Elapsed on a thread-pool thread, so the timer is stopped while a
             ' read runs and restarted in Finally. This stops reads from overlapping.
@@ -237,9 +237,9 @@ Public Class frmGetWeight
                     Sub()
                         ' The weight comes from this COM object created by ProgID on each tick,
                         ' not from the claimed _POSDevice.
-                        Dim oScaleIBSSO = Type.GetTypeFromProgID("IBS_Foxpro_Library.ScaleSO")
-                        Dim scaleIBSSO As Object = Activator.CreateInstance(oScaleIBSSO)
-                        Dim nWeight As Decimal? = oScaleIBSSO.InvokeMember("GetWeight", Reflection.BindingFlags.InvokeMethod, Nothing, scaleIBSSO, Nothing)
+                        Dim scaleIBSSOType = Type.GetTypeFromProgID("IBS_Foxpro_Library.ScaleSO")
+                        Dim scaleIBSSO As Object = Activator.CreateInstance(scaleIBSSOType)
+                        Dim nWeight As Decimal? = scaleIBSSOType.InvokeMember("GetWeight", Reflection.BindingFlags.InvokeMethod, Nothing, scaleIBSSO, Nothing)
 
                         ' A Nothing result from GetWeight leaves the last weight shown and turns
                         ' the bar red.
