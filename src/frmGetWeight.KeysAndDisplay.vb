@@ -20,9 +20,7 @@ Partial Public Class frmGetWeight
                 Dim dWeight As Decimal
 
                 If oCDPlugin IsNot Nothing Then
-                    Dim sDesc As String = ItemDesc.PadRight(oCDPlugin.LineLength(1))
-
-                    oCDPlugin.DisplayLine(sDesc, 1, True)
+                    oCDPlugin.DisplayLine(ItemDesc.PadRight(oCDPlugin.LineLength(1)), 1, True)
                     oCDPlugin.DisplayLine("Please Wait...    ", 2, True)
                 End If
 
